@@ -465,7 +465,7 @@ ErrorHandler:
         dim saTempName() as string
         dim strTempName as string
 
-        saTempName = txtDestinationFile.Text.Split("\")
+        saTempName = txtDestinationFile.Text.Split(Path.DirectorySeparatorChar)
         strTempName = saTempName(saTempName.Length - 1)
 
         ' Takes characters 4 to 6 of the file name before its first dot, so "ABCXYZ.txt" gives
@@ -476,14 +476,14 @@ ErrorHandler:
     private function getASRouteDir()
         dim saTempName() as string
 
-        ' Keeps everything up to and including the last backslash. With no destination chosen the
+        ' Keeps everything up to and including the last separator. With no destination chosen the
         ' result is Nothing, and ToString in readAS_RTE then raises the NullReferenceException
         ' caught there.
-        saTempName = txtDestinationFile.Text.Split("\")
+        saTempName = txtDestinationFile.Text.Split(Path.DirectorySeparatorChar)
         dim strTempPath as string
 
         for i as integer = 0 to saTempName.Length - 2
-            strTempPath &= saTempName(i) & "\"
+            strTempPath &= saTempName(i) & Path.DirectorySeparatorChar
 
         next
         getASRouteDir = strTempPath
