@@ -65,8 +65,8 @@ Public Class Form1
 
     Private Function GetSign(ByVal strCoord As String) As String
 
-        ' South and east come out negative, north and west positive.
-        If strCoord.Trim.StartsWith("S") Or strCoord.Trim.StartsWith("E") Then
+        ' South and west come out negative, north and east positive.
+        If strCoord.Trim.StartsWith("S") Or strCoord.Trim.StartsWith("W") Then
             Return "-"
         Else
             Return ""
@@ -386,9 +386,9 @@ Public Class Form1
             dblTempDist += wptWaypoints(i).dblDistance
             If dblTempDist < CDbl(txtDistEOD.Text) And dblTempDist + wptWaypoints(i - 1).dblDistance > CDbl(txtDistEOD.Text) Then
                 ' Example with 30 nm entered: waypoint i is 20 nm out and the leg before it is 50
-                ' nm. 30 + 20 = 50 is not below 70 - 30 = 40, so waypoint i - 1 gets intEODDist
-                ' 40. When the test holds, waypoint i gets a value of zero or less.
-                If CDbl(txtDistEOD.Text) + dblTempDist < dblTempDist + wptWaypoints(i - 1).dblDistance - CDbl(txtDistEOD.Text) Then
+                ' nm. 30 - 20 = 10 is below 70 - 30 = 40, so waypoint i gets intEODDist -10.
+                ' When the test holds, waypoint i gets a value of zero or less.
+                If CDbl(txtDistEOD.Text) - dblTempDist < dblTempDist + wptWaypoints(i - 1).dblDistance - CDbl(txtDistEOD.Text) Then
                     wptWaypoints(i).intEODAlt = CInt(txtAltEOD.Text)
                     wptWaypoints(i).intEODLine = CInt("2")
                     wptWaypoints(i).intEODSpeed = CInt(txtSpeedEOD.Text)

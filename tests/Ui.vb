@@ -25,14 +25,18 @@ Friend Module Ui
         Return f
     End Function
 
-    ' Clicks the button; answers(i) answers the i-th dialog that opens. Returns their captions.
+    ' Clicks the button; answers(i) answers the i-th dialog that opens. Returns their captions,
+    ' each message box's with its text, which Mono keeps in the field msgbox_text.
     Friend Function Click(ByVal button As Button, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
         Dim seen As New List(Of Form)
+        Dim shown As New List(Of String)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                        If Not TypeOf f Is Form1 AndAlso f.Visible AndAlso Not seen.Contains(f) AndAlso seen.Count < answers.Length Then
                                            seen.Add(f)
+                                           Dim text As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                           shown.Add(f.Text & If(text Is Nothing, "", ": " & text.GetValue(f)))
                                            answers(seen.Count - 1)(f)
                                        End If
                                    Next
@@ -41,7 +45,7 @@ Friend Module Ui
         button.PerformClick()
         timer.Dispose()
         Assert.Equal(answers.Length, seen.Count)
-        Return seen.Select(Function(f) f.Text).ToList()
+        Return shown
     End Function
 
     Friend Function Press(ByVal result As DialogResult) As Action(Of Form)
