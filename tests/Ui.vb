@@ -8,8 +8,11 @@ Friend Module Ui
     ' this empty temporary one, never the machine's.
     Friend ReadOnly RegistryDir As String = NewFolder()
 
+    ' HOME is the tests' own (test.runsettings): each run starts without the file dialogs' memory.
     Sub New()
         Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", RegistryDir)
+        Dim dialogMemory As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono", "mwf_config")
+        If File.Exists(dialogMemory) Then File.Delete(dialogMemory)
     End Sub
 
     Friend Function NewFolder() As String
