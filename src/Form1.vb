@@ -130,6 +130,7 @@ Public Class Form1
             srOutFile = New StreamWriter(txtDestinationFile.Text)
         Catch ex As ArgumentException
             MsgBox("Please choose a destination file first!")
+            srInFile.Close()
             Exit Function
         End Try
 
@@ -146,6 +147,9 @@ Public Class Form1
 
                     If i > 39 Then
                         MsgBox("Too many waypoints")
+                        srInFile.Close()
+                        srOutFile.Close()
+                        clearRoute()
                         Exit Function
                     End If
 
@@ -251,9 +255,9 @@ Public Class Form1
 
         For i As Integer = 0 To 39
             Try
-                ' Relies on unused slots having empty names, which clearRoute restores at the end
-                ' of CreateASFile. At i = 39 the i + 1 index raises IndexOutOfRangeException,
-                ' which is swallowed.
+                ' Relies on unused slots having empty names, which clearRoute restores after each
+                ' conversion and after a plan refused for too many waypoints. At i = 39 the i + 1
+                ' index raises IndexOutOfRangeException, which is swallowed.
                 If Not wptWaypoints(i).strName = "" And Not wptWaypoints(i + 1).strName = "" Then
                     ' Metres to nautical miles: 111195 m / 1000 / 1.852 is about 60.04 nm. The leg
                     ' is stored on the waypoint where it starts, so the last waypoint keeps 0.
@@ -278,6 +282,7 @@ Public Class Form1
                 strLine = srPLN.ReadLine
                 If strLine.StartsWith("AppVersion") Then
                     If strLine.Split("=")(1).StartsWith("9") Then
+                        srPLN.Close()
                         Return True
                     End If
                 End If
@@ -469,8 +474,8 @@ ErrorHandler:
         strTempName = saTempName(saTempName.Length - 1)
 
         ' Takes characters 4 to 6 of the file name before its first dot, so "ABCXYZ.txt" gives
-        ' "XYZ". Shorter names raise an exception.
-        getRouteName = strTempName.Split(".")(0).Substring(3, 3)
+        ' "XYZ". A shorter name gives what it has there, so "AS_AB.txt" gives "AB".
+        getRouteName = Mid(strTempName.Split(".")(0), 4, 3)
     end function
 
     private function getASRouteDir()
@@ -495,6 +500,7 @@ ErrorHandler:
         Dim srRTE As StreamReader
         Dim strLine As String
         Dim saTemp() As String
+        Dim blnWaiting As Boolean
 
         ' Removes the first item until RemoveAt throws on the empty list.
         Do While True
@@ -516,16 +522,22 @@ ErrorHandler:
             Exit Function
         End Try
 
-        ' Always lists 42 slots. Lines past the end of the file become "Free" entries, so slot 7
+        ' Always lists 42 slots. A line whose slot number is past i waits for its own slot, and
+        ' slot i, like each slot past the end of the file, becomes a "Free" entry, so slot 7
         ' appears as "007 (Free)".
         For i As Integer = 0 To 41
-            strLine = srRTE.ReadLine
+            If Not blnWaiting Then strLine = srRTE.ReadLine
+            blnWaiting = strLine IsNot Nothing AndAlso Val(strLine.Split(Chr(9), " ")(0)) > i
+            If blnWaiting Then
+                cboRteLines.Items.Add(Format(i, "000") & " (Free)")
+                Continue For
+            End If
             Try
                 saTemp = strLine.Split(Chr(9))
                 cboRteLines.Items.Add(saTemp(0) & " (" + saTemp(1) + ")")
             Catch ex As NullReferenceException
                 cboRteLines.Items.Add(Format(i, "000") & " (Free)")
-            Catch ex As IndexOutOfRangeException
+            Catch ex As IndexOutOfRangeException When strLine.Contains(" ")
                 saTemp = strLine.Split(" ")
                 cboRteLines.Items.Add(saTemp(0) & " (" + saTemp(1) + ")")
             Catch ex As Exception

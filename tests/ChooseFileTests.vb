@@ -24,6 +24,18 @@ Public Class ChooseFileTests
     End Sub
 
     <Fact>
+    Public Sub GapsInAS_RTEListTheirSlotsFreeAndABadLineGivesAMessage()
+        Dim routes As String = Ui.NewFolder()
+        File.WriteAllLines(Path.Combine(routes, "AS_RTE.txt"), {"000" & vbTab & "SEA", "001", "003" & vbTab & "YVR"})
+        Using f As Form1 = Ui.Shown()
+            Dim shown As List(Of String) = Ui.Click(f.btnOpenDestination, Ui.Choose(Path.Combine(routes, "AS_XYZ.txt")), Ui.Press(DialogResult.OK))
+            Assert.EndsWith(": There was some problem reading the AS_RTE.txt file. Please check the file format and try again.", shown(1))
+            Dim expected = {"000 (SEA)", "002 (Free)", "003 (YVR)"}.Concat(Enumerable.Range(4, 38).Select(Function(i) Format(i, "000") & " (Free)"))
+            Assert.Equal(expected, f.cboRteLines.Items.Cast(Of String))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DestinationWithoutAS_RTEGivesAMessageAndAnEmptyList()
         Using f As Form1 = Ui.Shown()
             Ui.Click(f.btnOpenDestination, Ui.Choose(Path.Combine(Ui.NewFolder(), "AS_XYZ.txt")), Ui.Press(DialogResult.OK))

@@ -13,20 +13,22 @@ Public Class ConvertTests
         Return lines.Select(Function(l) l.Replace(" ", vbTab)).ToArray()
     End Function
 
-    ' The main window with the plan (if any) chosen as source and AS_YVR.txt, in a route folder
-    ' whose AS_RTE.txt holds SEA and PDX, as destination.
+    ' The main window with the plan (if any) chosen as source and AS_YVR.txt (or the name given
+    ' in destination), in a route folder whose AS_RTE.txt holds SEA and PDX, as destination.
     Private Shared Function Prepared(ByVal plan As String, ByRef destination As String) As Form1
         Dim routes As String = Ui.NewFolder()
         File.WriteAllLines(Path.Combine(routes, "AS_RTE.txt"), Rows("000 SEA", "001 PDX"))
-        destination = Path.Combine(routes, "AS_YVR.txt")
+        destination = Path.Combine(routes, If(destination, "AS_YVR.txt"))
         Dim f As Form1 = Ui.Shown()
-        If plan IsNot Nothing Then
-            Dim source As String = Path.Combine(Ui.NewFolder(), "plan.pln")
-            File.WriteAllText(source, plan)
-            Ui.Click(f.btnOpenSource, Ui.Choose(source))
-        End If
+        If plan IsNot Nothing Then Ui.Click(f.btnOpenSource, Ui.Choose(Source(plan)))
         Ui.Click(f.btnOpenDestination, Ui.Choose(destination))
         Return f
+    End Function
+
+    Private Shared Function Source(ByVal plan As String) As String
+        Dim planFile As String = Path.Combine(Ui.NewFolder(), "plan.pln")
+        File.WriteAllText(planFile, plan)
+        Return planFile
     End Function
 
     Private Shared Function Index(ByVal destination As String) As String()
@@ -45,6 +47,16 @@ Public Class ConvertTests
                               "KSE 47.449833 -122.311833 0 0 0 0"), File.ReadAllLines(destination))
             Assert.Equal(Rows("000 SEA", "001 PDX", "003 YVR"), Index(destination))
             Assert.Contains("003 (YVR)", f.cboRteLines.Items.Cast(Of String))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFileNameShorterThanSixCharactersGivesTheRouteWhatItHas()
+        Dim destination As String = "AS_AB.txt"
+        Using f As Form1 = Prepared(Plan9, destination)
+            f.cboRteLines.SelectedIndex = 2
+            Ui.Click(f.btnConvert, Ui.Press(DialogResult.OK))
+            Assert.Equal(Rows("000 SEA", "001 PDX", "002 AB"), Index(destination))
         End Using
     End Sub
 
@@ -114,6 +126,11 @@ Public Class ConvertTests
             f.cboRteLines.SelectedIndex = 2
             Assert.EndsWith(": Too many waypoints", Ui.Click(f.btnConvert, Ui.Press(DialogResult.OK)).Single())
             Assert.Equal(Rows("000 SEA", "001 PDX"), Index(destination))
+
+            ' A shorter plan converted next keeps none of the refused plan's waypoints.
+            Ui.Click(f.btnOpenSource, Ui.Choose(Source(Plan9)))
+            Ui.Click(f.btnConvert, Ui.Press(DialogResult.OK))
+            Assert.Equal("KSE 47.449833 -122.311833 0 0 0 0", File.ReadAllLines(destination).Last().Replace(vbTab, " "))
         End Using
     End Sub
 
