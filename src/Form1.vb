@@ -17,7 +17,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenSource.Click
+    Private Sub btnOpenSource_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenSource.Click
         Dim fd As New OpenFileDialog
         Dim regKey As RegistryKey
 
@@ -37,7 +37,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
+    Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
         Application.Exit()
     End Sub
 
