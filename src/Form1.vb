@@ -43,7 +43,6 @@ Public Class Form1
 
     Private Function ConvertCoord(ByVal strCoord As String) As String
 
-        Dim stSeparator As New System.Globalization.NumberFormatInfo
         Dim strDecimals, strDegrees, strResult, strSign As String
 
         strSign = GetSign(strCoord)
@@ -82,12 +81,12 @@ Public Class Form1
 
         Dim strTemp1, strTemp2 As String
 
-        strTemp2 = CStr(strCoord.Split(" ")(1)).TrimEnd("'")
+        strTemp2 = strCoord.Split(" ")(1).TrimEnd("'")
 
         Try
             ' Minutes over 60 plus seconds over 3600, rounded to 6 places. Without a seconds token
             ' this raises IndexOutOfRangeException, and the catch uses minutes only.
-            strTemp1 = CStr(Decimal.Round(CType(((Val(strTemp2) / 60) + (Val(CStr(strCoord.Split(" ")(2)).TrimEnd(Chr(23)))) / 3600), Decimal), 6))
+            strTemp1 = CStr(Decimal.Round(CType(((Val(strTemp2) / 60) + (Val(strCoord.Split(" ")(2).TrimEnd(Chr(23)))) / 3600), Decimal), 6))
         Catch ex As IndexOutOfRangeException
             strTemp1 = CStr(Decimal.Round(CType((Val(strTemp2) / 60), Decimal), 6))
         End Try
@@ -233,7 +232,7 @@ Public Class Form1
                     swRTE.WriteLine()
                 End If
 
-                swRTE.Write(cboRteLines.Items(i).ToString.Split(" ")(0) + Chr(9) & getRouteName())
+                swRTE.Write(cboRteLines.Items(i).ToString.Split(" ")(0) + vbTab & getRouteName())
                 blnFirstRecord = False
             Else
                 If Not cboRteLines.Items(i).ToString.Split(" ")(1).TrimStart("(").TrimEnd(")") = "Free" Then
@@ -241,7 +240,7 @@ Public Class Form1
                         swRTE.WriteLine()
                     End If
 
-                    swRTE.Write(cboRteLines.Items(i).ToString.Split(" ")(0) + Chr(9) + cboRteLines.Items(i).ToString.Split(" ")(1).TrimStart("(").TrimEnd(")"))
+                    swRTE.Write(cboRteLines.Items(i).ToString.Split(" ")(0) + vbTab + cboRteLines.Items(i).ToString.Split(" ")(1).TrimStart("(").TrimEnd(")"))
 
                     blnFirstRecord = False
                 End If
@@ -395,13 +394,13 @@ Public Class Form1
                 ' When the test holds, waypoint i gets a value of zero or less.
                 If CDbl(txtDistEOD.Text) - dblTempDist < dblTempDist + wptWaypoints(i - 1).dblDistance - CDbl(txtDistEOD.Text) Then
                     wptWaypoints(i).intEODAlt = CInt(txtAltEOD.Text)
-                    wptWaypoints(i).intEODLine = CInt("2")
+                    wptWaypoints(i).intEODLine = 2
                     wptWaypoints(i).intEODSpeed = CInt(txtSpeedEOD.Text)
                     wptWaypoints(i).intEODDist = CInt(dblTempDist - CDbl(txtDistEOD.Text))
                     Exit For
                 Else
                     wptWaypoints(i - 1).intEODAlt = CInt(txtAltEOD.Text)
-                    wptWaypoints(i - 1).intEODLine = CInt("2")
+                    wptWaypoints(i - 1).intEODLine = 2
                     wptWaypoints(i - 1).intEODSpeed = CInt(txtSpeedEOD.Text)
                     wptWaypoints(i - 1).intEODDist = CInt(dblTempDist + wptWaypoints(i - 1).dblDistance - CDbl(txtDistEOD.Text))
                     Exit For
