@@ -79,19 +79,19 @@ Public Class Form1
 
     Private Function GetDecimals(ByVal strCoord As String) As String
 
-        Dim strTemp1, strTemp2 As String
+        Dim strDecimals, strMinutes As String
 
-        strTemp2 = strCoord.Split(" ")(1).TrimEnd("'")
+        strMinutes = strCoord.Split(" ")(1).TrimEnd("'")
 
         Try
             ' Minutes over 60 plus seconds over 3600, rounded to 6 places. Without a seconds token
             ' this raises IndexOutOfRangeException, and the catch uses minutes only.
-            strTemp1 = CStr(Decimal.Round(CType(((Val(strTemp2) / 60) + (Val(strCoord.Split(" ")(2).TrimEnd(Chr(23)))) / 3600), Decimal), 6))
+            strDecimals = CStr(Decimal.Round(CType(((Val(strMinutes) / 60) + (Val(strCoord.Split(" ")(2).TrimEnd(Chr(23)))) / 3600), Decimal), 6))
         Catch ex As IndexOutOfRangeException
-            strTemp1 = CStr(Decimal.Round(CType((Val(strTemp2) / 60), Decimal), 6))
+            strDecimals = CStr(Decimal.Round(CType((Val(strMinutes) / 60), Decimal), 6))
         End Try
 
-        Return strTemp1
+        Return strDecimals
 
     End Function
 
